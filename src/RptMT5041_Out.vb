@@ -440,7 +440,7 @@ Public Class RptMT5041_Out
         If gudtラジオボックス項目Data(cintRbn3).mintFlag = 1 Then
             lbl11.Visible = True
 
-            Select Case gintRbn2_Type
+            Select Case gintRbnFlag2
                 Case 1
                     lbl11.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm1
                 Case 2
@@ -470,7 +470,7 @@ Public Class RptMT5041_Out
         If gudtラジオボックス項目Data(cintRbn1).mintFlag = 1 Then
             lbl12.Visible = True
 
-            Select Case gintRbn1_Type
+            Select Case gintRbnFlag1
                 Case 1
                     lbl12.Text = gudtラジオボックス項目Data(cintRbn1).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn1).mstrchkNm1
                 Case 2

@@ -1,0 +1,3 @@
+Public Class FrmMT5041_設定
+    Inherits Form
+End Class
