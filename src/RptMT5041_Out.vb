@@ -628,7 +628,7 @@ Public Class RptMT5041_Out
                             dtbTitle.Rows.Add(row)
                         End If
 
-                        If .gudt項目Data(i).mintFlag = 10 Or .gudt項目Data(i).mintFlag = 10 Then
+                        If .gudt項目Data(i).mintFlag = 10 Or .gudt項目Data(i).mintFlag = 11 Then
 
 
                             intJ = intJ + 1
