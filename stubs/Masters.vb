@@ -9,6 +9,30 @@ Namespace clsMaster
         Public mobjcommDB As clsCommDB.clsCommDB
         Public mintKaisya As Integer
         Public mlngCd As Long
+
+        ''' <summary>First row of a query on the open connection (parameters name, value, ...), or Nothing.</summary>
+        Protected Function fncRow(ByVal strSQL As String, ByVal ParamArray objPara() As Object) As Object()
+            If mcnnMate Is Nothing OrElse mcnnMate.State <> ConnectionState.Open Then Return Nothing
+            Using cmd As New NpgsqlCommand(strSQL, mcnnMate)
+                For intI As Integer = 0 To objPara.Length - 2 Step 2
+                    cmd.Parameters.AddWithValue(CStr(objPara(intI)), objPara(intI + 1))
+                Next
+                Using rdr As NpgsqlDataReader = cmd.ExecuteReader()
+                    If Not rdr.Read() Then Return Nothing
+                    Dim objVal(rdr.FieldCount - 1) As Object
+                    rdr.GetValues(objVal)
+                    Return objVal
+                End Using
+            End Using
+        End Function
+
+        ''' <summary>Name of code mlngCd of company mintKaisya in a master table, or Nothing.</summary>
+        Protected Function fncName(ByVal strTable As String, ByVal strColumn As String) As String
+            Dim objRow() As Object = fncRow("SELECT name FROM " & strTable & " WHERE kaisya = @kaisya AND " & strColumn & " = @cd",
+                                            "kaisya", mintKaisya, "cd", mlngCd)
+            If objRow Is Nothing Then Return Nothing
+            Return CStr(objRow(0))
+        End Function
     End Class
 
     ''' <summary>店舗マスタ (m_tenpo)</summary>
@@ -16,7 +40,10 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrTenpo_Name As String = ""
         Public Function fncTenpo_Check() As Boolean
-            Return False
+            Dim strName As String = fncName("m_tenpo", "tenpo")
+            If strName Is Nothing Then Return False
+            mstrTenpo_Name = strName
+            Return True
         End Function
     End Class
 
@@ -25,7 +52,10 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrDbnri_Name As String = ""
         Public Function fncDbnri_Check() As Boolean
-            Return False
+            Dim strName As String = fncName("m_dbnri", "dbnri")
+            If strName Is Nothing Then Return False
+            mstrDbnri_Name = strName
+            Return True
         End Function
     End Class
 
@@ -34,7 +64,10 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrBunri_Name As String = ""
         Public Function fncBunri_Check() As Boolean
-            Return False
+            Dim strName As String = fncName("m_bunri", "bunri")
+            If strName Is Nothing Then Return False
+            mstrBunri_Name = strName
+            Return True
         End Function
     End Class
 
@@ -43,7 +76,10 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrBumon_Name As String = ""
         Public Function fncBumon_Check() As Boolean
-            Return False
+            Dim strName As String = fncName("m_bumon", "bumon")
+            If strName Is Nothing Then Return False
+            mstrBumon_Name = strName
+            Return True
         End Function
     End Class
 
@@ -52,11 +88,26 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrTanto_Name As String = ""
         Public Function fncTanto_Check() As Boolean
-            Return False
+            Dim strName As String = fncName("m_tanto", "tanto")
+            If strName Is Nothing Then Return False
+            mstrTanto_Name = strName
+            Return True
         End Function
         ''' <summary>Every staff row of the company: TANTO, TANTO_NM.</summary>
         Public Function fncTanto_Table() As DataTable
-            Return New DataTable
+            Dim dtbTanto As New DataTable
+            dtbTanto.Columns.Add("TANTO", GetType(Long))
+            dtbTanto.Columns.Add("TANTO_NM", GetType(String))
+            If mcnnMate Is Nothing OrElse mcnnMate.State <> ConnectionState.Open Then Return dtbTanto
+            Using cmd As New NpgsqlCommand("SELECT tanto, name FROM m_tanto WHERE kaisya = @kaisya ORDER BY tanto", mcnnMate)
+                cmd.Parameters.AddWithValue("kaisya", mintKaisya)
+                Using rdr As NpgsqlDataReader = cmd.ExecuteReader()
+                    Do While rdr.Read()
+                        dtbTanto.Rows.Add(rdr.GetInt64(0), rdr.GetString(1))
+                    Loop
+                End Using
+            End Using
+            Return dtbTanto
         End Function
     End Class
 
@@ -65,7 +116,10 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrSiire_Name As String = ""
         Public Function fncSiire_Check() As Boolean
-            Return False
+            Dim strName As String = fncName("m_siire", "siire")
+            If strName Is Nothing Then Return False
+            mstrSiire_Name = strName
+            Return True
         End Function
     End Class
 
@@ -74,7 +128,10 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrMaker_Name As String = ""
         Public Function fncMaker_Check() As Boolean
-            Return False
+            Dim strName As String = fncName("m_maker", "maker")
+            If strName Is Nothing Then Return False
+            mstrMaker_Name = strName
+            Return True
         End Function
     End Class
 
@@ -88,7 +145,14 @@ Namespace clsMaster
         Public mstrSyohn_Color As String = ""
         Public mstrSyohn_Size As String = ""
         Public Function fncSyohn_Check() As Boolean
-            Return False
+            Dim objRow() As Object = fncRow("SELECT name, hinban, color, size FROM m_syohn WHERE kaisya = @kaisya AND tenpo = @tenpo AND jan = @jan",
+                                            "kaisya", mintKaisya, "tenpo", If(mintSyohnTenpoLock = 1, mintTenpo, 0), "jan", mlngCd)
+            If objRow Is Nothing Then Return False
+            mstrSyohn_Name = CStr(objRow(0))
+            mstrSyohn_Hinban = CStr(objRow(1))
+            mstrSyohn_Color = CStr(objRow(2))
+            mstrSyohn_Size = CStr(objRow(3))
+            Return True
         End Function
     End Class
 
@@ -97,7 +161,10 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrClass_Name As String = ""
         Public Function fncClass_Check() As Boolean
-            Return False
+            Dim strName As String = fncName("m_class", "class")
+            If strName Is Nothing Then Return False
+            mstrClass_Name = strName
+            Return True
         End Function
     End Class
 
@@ -123,7 +190,14 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mudtSNAME(0) As udtSNAME
         Public Function fncその他名_get() As Boolean
-            Return False
+            With mudtSNAME(0)
+                Dim objRow() As Object = fncRow("SELECT value1, name FROM m_sname WHERE kaisya = @kaisya AND main = @main AND sub = @sub",
+                                                "kaisya", .mintKAISYA, "main", .mintMAIN, "sub", .mlngSUB)
+                If objRow Is Nothing Then Return False
+                .mdecVALUE1 = CDec(objRow(0))
+                .mstrNAME = CStr(objRow(1))
+            End With
+            Return True
         End Function
     End Class
 
@@ -138,9 +212,16 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mudtSYSTM(0) As udtSYSTM
         Public Sub subシステム_Clear_All()
+            ReDim mudtSYSTM(0)
         End Sub
         Public Function fncシステム_get() As Boolean
-            Return False
+            With mudtSYSTM(0)
+                Dim objRow() As Object = fncRow("SELECT hajime, sime FROM m_systm WHERE kaisya = @kaisya", "kaisya", .mintKAISYA)
+                If objRow Is Nothing Then Return False
+                .mintHAJIME = CInt(objRow(0))
+                .mintSIME = CInt(objRow(1))
+            End With
+            Return True
         End Function
     End Class
 
