@@ -1,7 +1,7 @@
 ''' <summary>
 ''' 仕入履歴問合せ: the start (Sub Main), the globals the screens share and the name lookups.
 ''' </summary>
-Module ModMT5041_Main
+Public Module ModMT5041_Main
 
     Public Const gstrPGMID As String = "MT5041"
     Public gstrVER As String = "Ver 1.00"
@@ -133,7 +133,11 @@ Module ModMT5041_Main
         mcnnMate = New Npgsql.NpgsqlConnection
         gdtbMain = New DataTable
         gdtbSyohn_Sub = New DataTable
-        Application.Run(New mFrmMT5041)
+        Dim frmMain As New mFrmMT5041
+        ' Mono ignores Close on a disabled form, and the host closes itself when the criteria
+        ' screen ends; the criteria screen is modal, so the host still takes no input.
+        frmMain.Enabled = True
+        Application.Run(frmMain)
     End Sub
 
     Public Function gFnc店舗名称取得(ByVal intTenpo As Integer) As String
