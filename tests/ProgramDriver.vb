@@ -22,11 +22,13 @@ Public Class ProgramDriver
                 Dim tmr As New System.Windows.Forms.Timer With {.Interval = 150}
                 AddHandler tmr.Tick,
                     Sub()
-                        If intStep >= steps.Length Then Return
-                        tmr.Stop()
+                        ' A step may open a modal screen and return only when it closes; the next
+                        ' steps then run from this timer inside that screen's loop.
+                        Dim intMine As Integer = intStep
+                        If intMine >= steps.Length OrElse errFail IsNot Nothing Then Return
+                        intStep = intMine + 1
                         Try
-                            If steps(intStep)() Then intStep += 1
-                            tmr.Start()
+                            If Not steps(intMine)() Then intStep = intMine
                         Catch ex As Exception
                             errFail = ex
                             CloseAll()
@@ -67,10 +69,75 @@ Public Class ProgramDriver
         Return True
     End Function
 
+    ''' <summary>Every control inside a control, depth first.</summary>
+    Public Shared Function AllControls(ByVal ctl As Control) As List(Of Control)
+        Dim lst As New List(Of Control)
+        For Each ctlChild As Control In ctl.Controls
+            lst.Add(ctlChild)
+            lst.AddRange(AllControls(ctlChild))
+        Next
+        Return lst
+    End Function
+
+    ''' <summary>Answers the open save dialog with a path, or cancels it (Nothing); False while there is none.</summary>
+    Public Shared Function AnswerFileDialog(ByVal strPath As String, Optional ByRef strOffered As String = Nothing) As Boolean
+        Dim frm As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.GetType().FullName.Contains("CommonDialog"))
+        If frm Is Nothing Then Return False
+        Dim lst As List(Of Control) = AllControls(frm)
+        Dim cboName As ComboBox = lst.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+        strOffered = cboName.Text
+        If strPath Is Nothing Then
+            lst.OfType(Of Button)().First(Function(b) b.Text = "Cancel").PerformClick()
+        Else
+            cboName.Text = strPath
+            lst.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+        End If
+        Return True
+    End Function
+
     Public Shared Sub CloseAll()
         For Each frm As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
             frm.Close()
         Next
+    End Sub
+
+    ''' <summary>Presses key n (1..24) on the criteria screen.</summary>
+    Public Shared Function Key(ByVal intKey As Integer) As Boolean
+        gFrmプリント範囲.subKey_Down(intKey)
+        Return True
+    End Function
+
+    ''' <summary>Presses key n (1..12) on the history view.</summary>
+    Public Shared Function ViewKey(ByVal intKey As Integer) As Boolean
+        Dim frm As FrmMT5041_履歴表示 = Open(Of FrmMT5041_履歴表示)()
+        If frm Is Nothing OrElse Not frm.Visible Then Return False
+        frm.CntFP.cntFkey_Down_Chk(intKey)
+        Return True
+    End Function
+
+    ''' <summary>The grid rows of the open history view, or Nothing while it is not up.</summary>
+    Public Shared Function ViewRows() As DataTable
+        Dim frm As FrmMT5041_履歴表示 = Open(Of FrmMT5041_履歴表示)()
+        If frm Is Nothing OrElse Not frm.Visible Then Return Nothing
+        Dim dgv As DataGridView = AllControls(frm).OfType(Of DataGridView)().First()
+        Return CType(dgv.DataSource, DataTable).Copy()
+    End Function
+
+    ''' <summary>Fills the criteria boxes: store From/To and date From/To.</summary>
+    Public Shared Function Criteria(ByVal strTenpoFrom As String, ByVal strTenpoTo As String, ByVal strDateFrom As String, ByVal strDateTo As String) As Boolean
+        If Not CriteriaShown() Then Return False
+        gFrmプリント範囲.txt店舗From.Text = strTenpoFrom
+        gFrmプリント範囲.txt店舗To.Text = strTenpoTo
+        gFrmプリント範囲.txt日付From.Text = strDateFrom
+        gFrmプリント範囲.txt日付To.Text = strDateTo
+        Return True
+    End Function
+
+    ''' <summary>Copies the settings file of the repository next to the tests, edited by the test.</summary>
+    Public Shared Sub ResetSettings(Optional ByVal edit As Func(Of String, String) = Nothing)
+        Dim strXml As String = File.ReadAllText(Path.Combine(AppDir, "..", "..", "..", "..", "stubs", "INI", "初期設定.xml"))
+        If edit IsNot Nothing Then strXml = edit(strXml)
+        File.WriteAllText(SettingsFile, strXml)
     End Sub
 
     ''' <summary>A step that waits until the criteria screen is up.</summary>
@@ -87,6 +154,15 @@ Public Class ProgramDriver
             End Using
         End Using
     End Sub
+
+    Public Shared Function SqlText(ByVal strSql As String) As String
+        Using cnn As New Npgsql.NpgsqlConnection("Host=127.0.0.1;Port=55432;Username=mt5041;Password=mt5041;Database=mt5041")
+            cnn.Open()
+            Using cmd As New Npgsql.NpgsqlCommand(strSql, cnn)
+                Return CStr(cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Function
 
     Public Shared Function SqlCount(ByVal strSql As String) As Long
         Using cnn As New Npgsql.NpgsqlConnection("Host=127.0.0.1;Port=55432;Username=mt5041;Password=mt5041;Database=mt5041")
