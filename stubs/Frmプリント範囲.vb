@@ -302,7 +302,7 @@ Namespace Frmプリント範囲
                         .NnsCharMode = NnsTextBox.NnsTextBox.CHAR_MODE.NUMBER
                         .NnsOnlyChar = If(fnc日付項目(intI), "/", "")
                     End If
-                    .SetBounds(intX, udt.mintPosY, Math.Max(udt.mintNnsMaxByte, 2) * 8 + 14, 22)
+                    .SetBounds(intX, udt.mintPosY, Math.Max(udt.mintNnsMaxByte, If(fnc日付項目(intI), 10, 2)) * 8 + 14, 22)
                     .TabIndex = udt.mintIndex * 10 + intS
                     .TabStop = udt.mintTabStop <> 0
                     .Visible = If(intS = 0, blnOn, blnTo)
@@ -537,7 +537,7 @@ Namespace Frmプリント範囲
             Return Replace(Replace(Replace(If(fnc項目(intI).mstrName, ""), "*", ""), ":", ""), "：", "").Trim
         End Function
 
-        ''' <summary>Message line: the error while one exists (this item's first), else this item's guide (Memo1).</summary>
+        ''' <summary>Message line: the error while one exists (this item's first), else the guide (Memo1) of the item in focus.</summary>
         Private Sub subMsg_Disp(ByVal intI As Integer)
             Dim strMsg As String = ""
             If mblnERR_On Then
@@ -548,7 +548,7 @@ Namespace Frmプリント範囲
                         If mstrErr(intJ) <> "" AndAlso (mblnErr(intJ, 0) OrElse mblnErr(intJ, 1) OrElse mblnErr(intJ, 2)) Then strMsg = mstrErr(intJ) : Exit For
                     Next
                 End If
-            ElseIf intI >= 1 AndAlso (mtxtBox(intI, 0).Focused OrElse mtxtBox(intI, 1).Focused) Then
+            ElseIf intI >= 1 AndAlso intI = mintFocus Then
                 strMsg = If(fnc項目(intI).mstrMemo1, "").Trim
             End If
             CntFP.mcntFPstrMsg = strMsg
@@ -563,6 +563,7 @@ Namespace Frmプリント範囲
 
         Private Sub subTxt_Leave(ByVal sender As Object, ByVal e As EventArgs)
             Dim intI As Integer = CInt(CType(sender, Control).Tag)
+            mintFocus = 0
             subTxt_Check(intI)
             RaiseEvent Frmプリント範囲_Lost(intI)
         End Sub

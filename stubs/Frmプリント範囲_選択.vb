@@ -25,10 +25,6 @@ Namespace Frmプリント範囲
         Private mstrSQL As String = ""
         Private mblnLoad As Boolean
 
-        Public Sub New()
-            Me.New("", "")
-        End Sub
-
         Protected Sub New(ByVal strTitle As String, ByVal strSQL As String)
             mstrSQL = strSQL
             Me.Text = strTitle

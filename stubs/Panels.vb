@@ -65,8 +65,9 @@ Namespace cntFkeyPanel
         Public Sub New()
             For intI As Integer = 1 To 24
                 Dim intCol As Integer = (intI - 1) Mod 12
-                mbtnKey(intI) = New Button With {.Name = "btnF" & intI, .Tag = intI, .Width = 80, .Height = 30,
-                    .Left = 4 + intCol * 84 + (intCol \ 4) * 8, .Top = If(intI <= 12, 64, 32), .TabStop = False}
+                ' Twelve keys in three groups of four fit a 1008-pixel panel.
+                mbtnKey(intI) = New Button With {.Name = "btnF" & intI, .Tag = intI, .Width = 76, .Height = 30,
+                    .Left = 4 + intCol * 80 + (intCol \ 4) * 8, .Top = If(intI <= 12, 64, 32), .TabStop = False}
                 AddHandler mbtnKey(intI).Click, AddressOf btnKey_Click
                 Me.Controls.Add(mbtnKey(intI))
             Next
@@ -96,7 +97,8 @@ Namespace cntFkeyPanel
                 Case 1
                     For intI As Integer = 1 To 24
                         With mbtnKey(intI)
-                            .Text = If(mcntFPstrB_NAME(intI) = "", "", mcntFPstrL_NAME(intI) & vbCrLf & mcntFPstrB_NAME(intI))
+                            ' One line: two lines do not fit the 30-pixel key.
+                            .Text = If(mcntFPstrB_NAME(intI) = "", "", mcntFPstrL_NAME(intI).Trim & " " & mcntFPstrB_NAME(intI))
                             .Enabled = mcntFPintF_FUNC(intI)
                             .Visible = mcntFPstrB_NAME(intI) <> ""
                             .BackColor = mcntFPcolBColor(intI)
