@@ -134,10 +134,12 @@ Public Module ModMT5041_Main
         gdtbMain = New DataTable
         gdtbSyohn_Sub = New DataTable
         Dim frmMain As New mFrmMT5041
-        ' Mono ignores Close on a disabled form, and the host closes itself when the criteria
-        ' screen ends; the criteria screen is modal, so the host still takes no input.
+        ' The host closes itself when the criteria screen ends, at F1 from inside that screen's
+        ' modal loop. Mono ignores Close on a disabled form, and ends a message loop only when its
+        ' own form closes, so the host runs enabled and modal; the criteria screen above it is
+        ' modal too, so the host still takes no input.
         frmMain.Enabled = True
-        Application.Run(frmMain)
+        frmMain.ShowDialog()
     End Sub
 
     Public Function gFnc店舗名称取得(ByVal intTenpo As Integer) As String

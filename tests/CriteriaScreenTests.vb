@@ -3,6 +3,7 @@ Public Class CriteriaScreenTests
 
     <Fact>
     Public Sub Start_ShowsTheCriteriaScreenAndWritesTheDefinition()
+        ProgramDriver.ResetSettings()
         File.Delete(ProgramDriver.DefinitionFile)
         Dim strCaption As String = "", strHeader() As String = Nothing, blnKeys() As Boolean = Nothing
         ProgramDriver.Run(

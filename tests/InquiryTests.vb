@@ -23,7 +23,7 @@ Public Class InquiryTests
                 Return ProgramDriver.ViewKey(1)
             End Function,
             Function()
-                If ProgramDriver.Open(Of FrmMT5041_履歴表示)().Visible Then Return False
+                If ProgramDriver.Open(Of FrmMT5041_履歴表示)() IsNot Nothing Then Return False
                 gFrmプリント範囲.txt店舗To.Text = "3"
                 gFrmプリント範囲.txt部門From.Text = "10"
                 gFrmプリント範囲.txt部門To.Text = "10"

@@ -9,26 +9,26 @@ Imports System.Threading
 ''' </summary>
 Public Class ProgramDriver
 
-    Public Shared ReadOnly AppDir As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
+    ''' <summary>The program joins INI onto Application.StartupPath: here, the test host's folder.</summary>
+    Public Shared ReadOnly AppDir As String = Application.StartupPath
+    Private Shared ReadOnly RepoDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..")
     Public Shared ReadOnly DefinitionFile As String = Path.Combine(AppDir, "INI", "MT5041_仕入履歴問合せ.xml")
     Public Shared ReadOnly SettingsFile As String = Path.Combine(AppDir, "INI", "初期設定.xml")
     Public Shared ReadOnly SJIS As System.Text.Encoding = System.Text.Encoding.GetEncoding("Shift_JIS")
 
+    Private Shared errFail As Exception
+
     Public Shared Sub Run(ByVal ParamArray steps() As Func(Of Boolean))
-        Dim errFail As Exception = Nothing
+        errFail = Nothing
         Dim intStep As Integer = 0
         Dim thr As New Thread(
             Sub()
                 Dim tmr As New System.Windows.Forms.Timer With {.Interval = 150}
                 AddHandler tmr.Tick,
                     Sub()
-                        ' A step may open a modal screen and return only when it closes; the next
-                        ' steps then run from this timer inside that screen's loop.
-                        Dim intMine As Integer = intStep
-                        If intMine >= steps.Length OrElse errFail IsNot Nothing Then Return
-                        intStep = intMine + 1
+                        If intStep >= steps.Length OrElse errFail IsNot Nothing Then Return
                         Try
-                            If Not steps(intMine)() Then intStep = intMine
+                            If steps(intStep)() Then intStep += 1
                         Catch ex As Exception
                             errFail = ex
                             CloseAll()
@@ -44,7 +44,7 @@ Public Class ProgramDriver
             End Sub)
         thr.SetApartmentState(ApartmentState.STA)
         thr.Start()
-        If Not thr.Join(TimeSpan.FromSeconds(180)) Then
+        If Not thr.Join(TimeSpan.FromSeconds(90)) Then
             Throw New TimeoutException("program still running at step " & intStep)
         End If
         If errFail IsNot Nothing Then Throw New Exception("step " & intStep & " failed", errFail)
@@ -101,18 +101,33 @@ Public Class ProgramDriver
         Next
     End Sub
 
+    ''' <summary>
+    ''' Runs an action after the current step, from the message loop: a timer tick does not come
+    ''' again on Mono while its handler runs, and keys open modal screens.
+    ''' </summary>
+    Public Shared Function Post(ByVal frm As Form, ByVal act As Action) As Boolean
+        frm.BeginInvoke(New MethodInvoker(
+            Sub()
+                Try
+                    act()
+                Catch ex As Exception
+                    If errFail Is Nothing Then errFail = ex
+                    CloseAll()
+                End Try
+            End Sub))
+        Return True
+    End Function
+
     ''' <summary>Presses key n (1..24) on the criteria screen.</summary>
     Public Shared Function Key(ByVal intKey As Integer) As Boolean
-        gFrmプリント範囲.subKey_Down(intKey)
-        Return True
+        Return Post(gFrmプリント範囲, Sub() gFrmプリント範囲.subKey_Down(intKey))
     End Function
 
     ''' <summary>Presses key n (1..12) on the history view.</summary>
     Public Shared Function ViewKey(ByVal intKey As Integer) As Boolean
         Dim frm As FrmMT5041_履歴表示 = Open(Of FrmMT5041_履歴表示)()
         If frm Is Nothing OrElse Not frm.Visible Then Return False
-        frm.CntFP.cntFkey_Down_Chk(intKey)
-        Return True
+        Return Post(frm, Sub() frm.CntFP.cntFkey_Down_Chk(intKey))
     End Function
 
     ''' <summary>The grid rows of the open history view, or Nothing while it is not up.</summary>
@@ -135,8 +150,9 @@ Public Class ProgramDriver
 
     ''' <summary>Copies the settings file of the repository next to the tests, edited by the test.</summary>
     Public Shared Sub ResetSettings(Optional ByVal edit As Func(Of String, String) = Nothing)
-        Dim strXml As String = File.ReadAllText(Path.Combine(AppDir, "..", "..", "..", "..", "stubs", "INI", "初期設定.xml"))
+        Dim strXml As String = File.ReadAllText(Path.Combine(RepoDir, "stubs", "INI", "初期設定.xml"))
         If edit IsNot Nothing Then strXml = edit(strXml)
+        Directory.CreateDirectory(Path.GetDirectoryName(SettingsFile))
         File.WriteAllText(SettingsFile, strXml)
     End Sub
 
