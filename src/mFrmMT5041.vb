@@ -273,7 +273,9 @@ Public Class mFrmMT5041
         ' only this local.
         Dim gFrmプリント範囲 As Frmプリント範囲.mFrmプリント範囲
 
-
+        ' Mono still raises Shown after Load has closed the form (a screen definition that fails to
+        ' read), when FormClosed has already released the dialog.
+        If ModMT5041_Main.gFrmプリント範囲 Is Nothing Then Exit Sub
         gFrmプリント範囲 = ModMT5041_Main.gFrmプリント範囲
 
         AddHandler gFrmプリント範囲.Frmプリント範囲_ShownGo, AddressOf gFrmプリント範囲_ShownGo

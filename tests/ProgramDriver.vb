@@ -156,6 +156,17 @@ Public Class ProgramDriver
         File.WriteAllText(SettingsFile, strXml)
     End Sub
 
+    ''' <summary>Edits the screen definition, written first by a start of the program when missing.</summary>
+    Public Shared Sub EditDefinition(ByVal edit As Func(Of String, String))
+        If Not File.Exists(DefinitionFile) Then Run(Function() CriteriaShown() AndAlso Key(1))
+        File.WriteAllText(DefinitionFile, edit(File.ReadAllText(DefinitionFile, SJIS)), SJIS)
+    End Sub
+
+    ''' <summary>Sets the Flag field of one item line of the screen definition (e.g. "Xml店舗", 10).</summary>
+    Public Shared Function SetFlag(ByVal strXml As String, ByVal strItem As String, ByVal intFlag As Integer) As String
+        Return System.Text.RegularExpressions.Regex.Replace(strXml, "(<" & strItem & ">Dummy,[^,]*,)\d{4}", "${1}" & intFlag.ToString("0000"))
+    End Function
+
     ''' <summary>A step that waits until the criteria screen is up.</summary>
     Public Shared Function CriteriaShown() As Boolean
         Return gFrmプリント範囲 IsNot Nothing AndAlso gFrmプリント範囲.Visible
