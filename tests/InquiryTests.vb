@@ -37,7 +37,7 @@ Public Class InquiryTests
             End Function,
             Function() ProgramDriver.Key(1))
 
-        Assert.Equal(ProgramDriver.SqlCount(C_Lines & "AND tenpo = 1"), dtbFirst.Rows.Count)
+        Assert.Equal(CLng(ProgramDriver.Sql(C_Lines & "AND tenpo = 1")), dtbFirst.Rows.Count)
         Assert.Equal("部門", strHeading)
         Assert.Equal("本店", strStoreName)
         Dim strKeys As String = ""
@@ -56,7 +56,7 @@ Public Class InquiryTests
             Assert.Equal(CInt(row!DELDATE) = 99999999, CStr(row!BIKOU) = "エラーデータ")
         Next
         Assert.Contains(dtbFirst.Rows.Cast(Of DataRow)(), Function(r) CStr(r!BIKOU) = "エラーデータ")
-        Assert.Equal(ProgramDriver.SqlCount(C_Lines & "AND tenpo BETWEEN 1 AND 3 AND bumon = 10"), dtbSecond.Rows.Count)
+        Assert.Equal(CLng(ProgramDriver.Sql(C_Lines & "AND tenpo BETWEEN 1 AND 3 AND bumon = 10")), dtbSecond.Rows.Count)
         Assert.All(dtbSecond.Rows.Cast(Of DataRow)(), Sub(r) Assert.Equal(10, CInt(r!BUMON)))
     End Sub
 
@@ -92,7 +92,7 @@ Public Class InquiryTests
                 Return ProgramDriver.Key(1)
             End Function)
         Assert.False(blnFetched)
-        Assert.Equal(ProgramDriver.SqlText("SELECT text FROM m_msg WHERE msgno = 17"), strPanel)
+        Assert.Equal(CStr(ProgramDriver.Sql("SELECT text FROM m_msg WHERE msgno = 17")), strPanel)
     End Sub
 
     <Fact>
@@ -128,7 +128,7 @@ Public Class InquiryTests
             End Function,
             Function() ProgramDriver.Key(1))
         Assert.True(blnDateFocus)
-        Assert.Equal(ProgramDriver.SqlCount(C_Lines & "AND tenpo = 2"), dtb.Rows.Count)
+        Assert.Equal(CLng(ProgramDriver.Sql(C_Lines & "AND tenpo = 2")), dtb.Rows.Count)
     End Sub
 
     <Fact>

@@ -26,7 +26,7 @@ Public Class OutputTests
     End Function
 
     Private Shared Function Message(ByVal intNo As Integer) As String
-        Return ProgramDriver.SqlText("SELECT text FROM m_msg WHERE msgno = " & intNo)
+        Return CStr(ProgramDriver.Sql("SELECT text FROM m_msg WHERE msgno = " & intNo))
     End Function
 
     <Fact>
@@ -55,7 +55,7 @@ Public Class OutputTests
         Assert.Equal({Message(27), Message(21), Message(22)}, strMsgs.ToArray())
         Assert.False(File.Exists(Path.Combine(OutDir, "out.txt")))
         Dim strLines() As String = File.ReadAllText(strFile, ProgramDriver.SJIS).Split({vbCrLf}, StringSplitOptions.None)
-        Assert.Equal(ProgramDriver.SqlCount(C_Lines) + 3, strLines.Length)
+        Assert.Equal(CLng(ProgramDriver.Sql(C_Lines)) + 3, strLines.Length)
         Assert.Equal("", strLines.Last())
         Assert.Equal("仕入履歴問合せ(MT5041)", strLines(0))
         Assert.Equal("部門,部門名称,商品,商品名称,伝票日付,仕入先,仕入先名称,店舗,店舗名称,担当,担当者名称,区分名称,仕入伝票,発注伝票,数量,原単価,原金額,売単価,売価金額,備考,", strLines(1))
@@ -96,7 +96,7 @@ Public Class OutputTests
         Assert.Contains("自由選択", strTexts)
         Assert.Contains("本店", strTexts)
         Assert.Contains(strTexts, Function(t) t Like "####/##/##")
-        Assert.Equal(ProgramDriver.SqlCount(C_Lines), pages.Sum(Function(p) p.Items.Where(Function(i) i.Text = "本店").Count()))
+        Assert.Equal(CLng(ProgramDriver.Sql(C_Lines)), pages.Sum(Function(p) p.Items.Where(Function(i) i.Text = "本店").Count()))
     End Sub
 
     <Fact>

@@ -172,30 +172,12 @@ Public Class ProgramDriver
         Return gFrmプリント範囲 IsNot Nothing AndAlso gFrmプリント範囲.Visible
     End Function
 
-    ''' <summary>Runs SQL on the demo database (test setup only).</summary>
-    Public Shared Sub Sql(ByVal strSql As String)
+    ''' <summary>Runs SQL on the demo database (test setup and expected values); the first value.</summary>
+    Public Shared Function Sql(ByVal strSql As String) As Object
         Using cnn As New Npgsql.NpgsqlConnection("Host=127.0.0.1;Port=55432;Username=mt5041;Password=mt5041;Database=mt5041")
             cnn.Open()
             Using cmd As New Npgsql.NpgsqlCommand(strSql, cnn)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
-    Public Shared Function SqlText(ByVal strSql As String) As String
-        Using cnn As New Npgsql.NpgsqlConnection("Host=127.0.0.1;Port=55432;Username=mt5041;Password=mt5041;Database=mt5041")
-            cnn.Open()
-            Using cmd As New Npgsql.NpgsqlCommand(strSql, cnn)
-                Return CStr(cmd.ExecuteScalar())
-            End Using
-        End Using
-    End Function
-
-    Public Shared Function SqlCount(ByVal strSql As String) As Long
-        Using cnn As New Npgsql.NpgsqlConnection("Host=127.0.0.1;Port=55432;Username=mt5041;Password=mt5041;Database=mt5041")
-            cnn.Open()
-            Using cmd As New Npgsql.NpgsqlCommand(strSql, cnn)
-                Return CLng(cmd.ExecuteScalar())
+                Return cmd.ExecuteScalar()
             End Using
         End Using
     End Function

@@ -48,7 +48,7 @@ Public Class SelectionTests
         Finally
             File.Delete(ProgramDriver.DefinitionFile)
         End Try
-        Assert.Equal(ProgramDriver.SqlCount(C_Lines & "AND tenpo IN (1, 3) AND bumon = 20"), dtbStores.Rows.Count)
+        Assert.Equal(CLng(ProgramDriver.Sql(C_Lines & "AND tenpo IN (1, 3) AND bumon = 20")), dtbStores.Rows.Count)
         Assert.All(dtbStores.Rows.Cast(Of DataRow)(), Sub(r) Assert.Contains(CInt(r!TENPO), {1, 3}))
         Assert.True(blnEmptyMessage)
     End Sub
@@ -94,7 +94,7 @@ Public Class SelectionTests
             File.Delete(ProgramDriver.DefinitionFile)
         End Try
         For intF As Integer = 0 To 4
-            Dim lngExpected As Long = ProgramDriver.SqlCount(C_Lines & "AND " & filters(intF * 3 + 1) & " = " & filters(intF * 3 + 2))
+            Dim lngExpected As Long = CLng(ProgramDriver.Sql(C_Lines & "AND " & filters(intF * 3 + 1) & " = " & filters(intF * 3 + 2)))
             Assert.True(lngExpected > 0 AndAlso lngExpected < 42)
             Assert.Equal(lngExpected, intCounts(intF))
         Next
