@@ -63,6 +63,14 @@ Namespace Frmモニター明細
         Public mintKISETU_Free_MAX As Integer
         Public mblnKisetuFree As Boolean
 
+        ''' <summary>Get index → column of gdtbOutTableM (the table at the top of this file).</summary>
+        Private Shared ReadOnly mdicGet As New SortedDictionary(Of Integer, String) From {
+            {2, "S_DATE"}, {3, "TENPO"}, {4, "KUBN"}, {6, "SIIRE"}, {7, "SEQ"}, {9, "DENP"}, {10, "GYO"}, {12, "TANTO"}, {13, "MAKER"},
+            {14, "BUMON"}, {15, "JAN"}, {20, "KOSU"}, {23, "DKINN"}, {26, "UKINN"}, {29, "DKEIN"}, {32, "UKEIN"}, {36, "DELDATE"}, {51, "HDENP"}}
+        ''' <summary>WHERE slot → column of the table.</summary>
+        Private Shared ReadOnly mdicWhere As New SortedDictionary(Of Integer, String) From {
+            {1, "s_date"}, {3, "tenpo"}, {4, "dbnri"}, {5, "bunri"}, {6, "bumon"}, {7, "siire"}, {8, "maker"}, {9, "class"}, {10, "jan"}, {11, "tanto"}, {29, "kisetu"}}
+
         Private ReadOnly mlblMsg As New Label
         Private ReadOnly mbtnCancel As New Button
         Private WithEvents mtmrStart As New Timer
@@ -157,12 +165,13 @@ Namespace Frmモニター明細
                 Application.DoEvents()
                 Using cmd As New NpgsqlCommand()
                     cmd.Connection = gcnnMate
-                    For Each intI As Integer In New Integer() {2, 3, 4, 6, 7, 9, 10, 12, 13, 14, 15, 20, 23, 26, 29, 32, 36, 51}
-                        If gPara取得M(intI).blnGetFlag Then strCols.Add(fncGetColumn(intI))
+                    For Each kvp As KeyValuePair(Of Integer, String) In mdicGet
+                        If gPara取得M(kvp.Key).blnGetFlag Then strCols.Add(kvp.Value)
                     Next
-                    For Each intI As Integer In New Integer() {1, 3, 4, 5, 6, 7, 8, 9, 10, 11, 29}
+                    For Each kvp As KeyValuePair(Of Integer, String) In mdicWhere
+                        Dim intI As Integer = kvp.Key
+                        Dim strCol As String = kvp.Value
                         If Not gPara基本(intI).blnWhereFlag Then Continue For
-                        Dim strCol As String = fncWhereColumn(intI)
                         Dim lngFree() As Long = fncFreeList(intI)
                         If lngFree Is Nothing Then
                             strWhere.Add(strCol & " BETWEEN @f" & intI & " AND @t" & intI)
@@ -205,47 +214,6 @@ Namespace Frmモニター明細
                 Case 36 : Return "t_siire_rireki"
             End Select
             Throw New ArgumentException("gintTABLE " & gintTABLE)
-        End Function
-
-        Private Function fncGetColumn(ByVal intI As Integer) As String
-            Select Case intI
-                Case 2 : Return "S_DATE"
-                Case 3 : Return "TENPO"
-                Case 4 : Return "KUBN"
-                Case 6 : Return "SIIRE"
-                Case 7 : Return "SEQ"
-                Case 9 : Return "DENP"
-                Case 10 : Return "GYO"
-                Case 12 : Return "TANTO"
-                Case 13 : Return "MAKER"
-                Case 14 : Return "BUMON"
-                Case 15 : Return "JAN"
-                Case 20 : Return "KOSU"
-                Case 23 : Return "DKINN"
-                Case 26 : Return "UKINN"
-                Case 29 : Return "DKEIN"
-                Case 32 : Return "UKEIN"
-                Case 36 : Return "DELDATE"
-                Case 51 : Return "HDENP"
-            End Select
-            Return Nothing
-        End Function
-
-        Private Function fncWhereColumn(ByVal intI As Integer) As String
-            Select Case intI
-                Case 1 : Return "s_date"
-                Case 3 : Return "tenpo"
-                Case 4 : Return "dbnri"
-                Case 5 : Return "bunri"
-                Case 6 : Return "bumon"
-                Case 7 : Return "siire"
-                Case 8 : Return "maker"
-                Case 9 : Return "class"
-                Case 10 : Return "jan"
-                Case 11 : Return "tanto"
-                Case 29 : Return "kisetu"
-            End Select
-            Return Nothing
         End Function
 
         ''' <summary>The free list of a slot (first *_Free_MAX codes) when its free flag is set, else Nothing.</summary>

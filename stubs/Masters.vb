@@ -26,12 +26,13 @@ Namespace clsMaster
             End Using
         End Function
 
-        ''' <summary>Name of code mlngCd of company mintKaisya in a master table, or Nothing.</summary>
-        Protected Function fncName(ByVal strTable As String, ByVal strColumn As String) As String
+        ''' <summary>Name of code mlngCd of company mintKaisya in a master table into strName; False when not found.</summary>
+        Protected Function fncName(ByVal strTable As String, ByVal strColumn As String, ByRef strName As String) As Boolean
             Dim objRow() As Object = fncRow("SELECT name FROM " & strTable & " WHERE kaisya = @kaisya AND " & strColumn & " = @cd",
                                             "kaisya", mintKaisya, "cd", mlngCd)
-            If objRow Is Nothing Then Return Nothing
-            Return CStr(objRow(0))
+            If objRow Is Nothing Then Return False
+            strName = CStr(objRow(0))
+            Return True
         End Function
     End Class
 
@@ -40,23 +41,13 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrTenpo_Name As String = ""
         Public Function fncTenpo_Check() As Boolean
-            Dim strName As String = fncName("m_tenpo", "tenpo")
-            If strName Is Nothing Then Return False
-            mstrTenpo_Name = strName
-            Return True
+            Return fncName("m_tenpo", "tenpo", mstrTenpo_Name)
         End Function
     End Class
 
-    ''' <summary>大分類マスタ (m_dbnri)</summary>
+    ''' <summary>大分類マスタ (m_dbnri); the program connects it but never queries it.</summary>
     Public Class clsDbnri
         Inherits clsMasterBase
-        Public mstrDbnri_Name As String = ""
-        Public Function fncDbnri_Check() As Boolean
-            Dim strName As String = fncName("m_dbnri", "dbnri")
-            If strName Is Nothing Then Return False
-            mstrDbnri_Name = strName
-            Return True
-        End Function
     End Class
 
     ''' <summary>分類マスタ (m_bunri)</summary>
@@ -64,10 +55,7 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrBunri_Name As String = ""
         Public Function fncBunri_Check() As Boolean
-            Dim strName As String = fncName("m_bunri", "bunri")
-            If strName Is Nothing Then Return False
-            mstrBunri_Name = strName
-            Return True
+            Return fncName("m_bunri", "bunri", mstrBunri_Name)
         End Function
     End Class
 
@@ -76,10 +64,7 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrBumon_Name As String = ""
         Public Function fncBumon_Check() As Boolean
-            Dim strName As String = fncName("m_bumon", "bumon")
-            If strName Is Nothing Then Return False
-            mstrBumon_Name = strName
-            Return True
+            Return fncName("m_bumon", "bumon", mstrBumon_Name)
         End Function
     End Class
 
@@ -88,10 +73,7 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrTanto_Name As String = ""
         Public Function fncTanto_Check() As Boolean
-            Dim strName As String = fncName("m_tanto", "tanto")
-            If strName Is Nothing Then Return False
-            mstrTanto_Name = strName
-            Return True
+            Return fncName("m_tanto", "tanto", mstrTanto_Name)
         End Function
         ''' <summary>Every staff row of the company: TANTO, TANTO_NM.</summary>
         Public Function fncTanto_Table() As DataTable
@@ -116,10 +98,7 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrSiire_Name As String = ""
         Public Function fncSiire_Check() As Boolean
-            Dim strName As String = fncName("m_siire", "siire")
-            If strName Is Nothing Then Return False
-            mstrSiire_Name = strName
-            Return True
+            Return fncName("m_siire", "siire", mstrSiire_Name)
         End Function
     End Class
 
@@ -128,10 +107,7 @@ Namespace clsMaster
         Inherits clsMasterBase
         Public mstrMaker_Name As String = ""
         Public Function fncMaker_Check() As Boolean
-            Dim strName As String = fncName("m_maker", "maker")
-            If strName Is Nothing Then Return False
-            mstrMaker_Name = strName
-            Return True
+            Return fncName("m_maker", "maker", mstrMaker_Name)
         End Function
     End Class
 
@@ -156,16 +132,9 @@ Namespace clsMaster
         End Function
     End Class
 
-    ''' <summary>クラスマスタ (m_class)</summary>
+    ''' <summary>クラスマスタ (m_class); the program connects it but never queries it.</summary>
     Public Class clsClass
         Inherits clsMasterBase
-        Public mstrClass_Name As String = ""
-        Public Function fncClass_Check() As Boolean
-            Dim strName As String = fncName("m_class", "class")
-            If strName Is Nothing Then Return False
-            mstrClass_Name = strName
-            Return True
-        End Function
     End Class
 
     ''' <summary>Masters the program connects but never queries (Kmf, Regmf).</summary>
@@ -182,7 +151,6 @@ Namespace clsMaster
         Public mintMAIN As Integer
         Public mlngSUB As Long
         Public mdecVALUE1 As Decimal
-        Public mstrNAME As String
     End Structure
 
     ''' <summary>その他名称 (m_sname): company, main, sub → VALUE1.</summary>
@@ -191,11 +159,10 @@ Namespace clsMaster
         Public mudtSNAME(0) As udtSNAME
         Public Function fncその他名_get() As Boolean
             With mudtSNAME(0)
-                Dim objRow() As Object = fncRow("SELECT value1, name FROM m_sname WHERE kaisya = @kaisya AND main = @main AND sub = @sub",
+                Dim objRow() As Object = fncRow("SELECT value1 FROM m_sname WHERE kaisya = @kaisya AND main = @main AND sub = @sub",
                                                 "kaisya", .mintKAISYA, "main", .mintMAIN, "sub", .mlngSUB)
                 If objRow Is Nothing Then Return False
                 .mdecVALUE1 = CDec(objRow(0))
-                .mstrNAME = CStr(objRow(1))
             End With
             Return True
         End Function

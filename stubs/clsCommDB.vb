@@ -48,8 +48,6 @@ Namespace clsCommDB
         Public mintSYSDATE As Integer
         Public mintSYSDATE_Time As Integer
         Public mstrMsg_1 As String = ""
-        Public mstrMsg_2 As String = ""
-        Public mstrMsg_3 As String = ""
 
         Public mstrCSV_Write_Title As String = ""
         Public mstrCSV_Write_Path As String = ""
@@ -114,31 +112,21 @@ Namespace clsCommDB
             End Using
         End Sub
 
-        ''' <summary>Texts of messages intFrom to intTo into mstrMsg_1, mstrMsg_2, ...; False when none is found.</summary>
+        ''' <summary>Text of the first message from intFrom to intTo into mstrMsg_1; False when none is found.</summary>
         Public Function FncGET_MSG(ByVal intFrom As Integer, ByVal intTo As Integer) As Boolean
-            Dim blnFound As Boolean = False
             mstrMsg_1 = ""
-            mstrMsg_2 = ""
-            mstrMsg_3 = ""
             Try
-                Using cmd As New NpgsqlCommand("SELECT msgno, text FROM m_msg WHERE msgno BETWEEN @from AND @to ORDER BY msgno", mcnnMate)
+                Using cmd As New NpgsqlCommand("SELECT text FROM m_msg WHERE msgno BETWEEN @from AND @to ORDER BY msgno LIMIT 1", mcnnMate)
                     cmd.Parameters.AddWithValue("from", intFrom)
                     cmd.Parameters.AddWithValue("to", intTo)
-                    Using rdr As NpgsqlDataReader = cmd.ExecuteReader()
-                        Do While rdr.Read()
-                            blnFound = True
-                            Select Case rdr.GetInt32(0) - intFrom + 1
-                                Case 1 : mstrMsg_1 = rdr.GetString(1)
-                                Case 2 : mstrMsg_2 = rdr.GetString(1)
-                                Case 3 : mstrMsg_3 = rdr.GetString(1)
-                            End Select
-                        Loop
-                    End Using
+                    Dim objText As Object = cmd.ExecuteScalar()
+                    If objText Is Nothing Then Return False
+                    mstrMsg_1 = CStr(objText)
                 End Using
             Catch ex As Exception
                 Return False
             End Try
-            Return blnFound
+            Return True
         End Function
 
         ''' <summary>
