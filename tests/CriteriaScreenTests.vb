@@ -49,7 +49,7 @@ Public Class CriteriaScreenTests
             File.Delete(ProgramDriver.DefinitionFile)
         End Try
         Assert.Equal("店コード*:", strCaption.Trim())
-        Assert.Equal(CStr(ProgramDriver.Sql("SELECT text FROM m_msg WHERE msgno = 90")), strMsg)
+        Assert.Equal(ProgramDriver.Message(90), strMsg)
     End Sub
 
     <Fact>

@@ -1,8 +1,6 @@
 ''' <summary>Jobs 4, 5, 8, 13: F12 実行, the history view, the fixed store, 専門店 mode.</summary>
 Public Class InquiryTests
 
-    Private Const C_Lines As String = "SELECT count(*) FROM t_siire_rireki WHERE s_date BETWEEN 20261001 AND 20261130 "
-
     Public Sub New()
         ProgramDriver.ResetSettings()
     End Sub
@@ -37,7 +35,7 @@ Public Class InquiryTests
             End Function,
             Function() ProgramDriver.Key(1))
 
-        Assert.Equal(CLng(ProgramDriver.Sql(C_Lines & "AND tenpo = 1")), dtbFirst.Rows.Count)
+        Assert.Equal(CLng(ProgramDriver.Sql(ProgramDriver.DemoLines & "AND tenpo = 1")), dtbFirst.Rows.Count)
         Assert.Equal("部門", strHeading)
         Assert.Equal("本店", strStoreName)
         Dim strKeys As String = ""
@@ -56,7 +54,7 @@ Public Class InquiryTests
             Assert.Equal(CInt(row!DELDATE) = 99999999, CStr(row!BIKOU) = "エラーデータ")
         Next
         Assert.Contains(dtbFirst.Rows.Cast(Of DataRow)(), Function(r) CStr(r!BIKOU) = "エラーデータ")
-        Assert.Equal(CLng(ProgramDriver.Sql(C_Lines & "AND tenpo BETWEEN 1 AND 3 AND bumon = 10")), dtbSecond.Rows.Count)
+        Assert.Equal(CLng(ProgramDriver.Sql(ProgramDriver.DemoLines & "AND tenpo BETWEEN 1 AND 3 AND bumon = 10")), dtbSecond.Rows.Count)
         Assert.All(dtbSecond.Rows.Cast(Of DataRow)(), Sub(r) Assert.Equal(10, CInt(r!BUMON)))
     End Sub
 
@@ -92,7 +90,7 @@ Public Class InquiryTests
                 Return ProgramDriver.Key(1)
             End Function)
         Assert.False(blnFetched)
-        Assert.Equal(CStr(ProgramDriver.Sql("SELECT text FROM m_msg WHERE msgno = 17")), strPanel)
+        Assert.Equal(ProgramDriver.Message(17), strPanel)
     End Sub
 
     <Fact>
@@ -128,7 +126,7 @@ Public Class InquiryTests
             End Function,
             Function() ProgramDriver.Key(1))
         Assert.True(blnDateFocus)
-        Assert.Equal(CLng(ProgramDriver.Sql(C_Lines & "AND tenpo = 2")), dtb.Rows.Count)
+        Assert.Equal(CLng(ProgramDriver.Sql(ProgramDriver.DemoLines & "AND tenpo = 2")), dtb.Rows.Count)
     End Sub
 
     <Fact>

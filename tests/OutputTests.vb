@@ -1,7 +1,7 @@
 ''' <summary>Jobs 9 to 12 and 14: CSV, report preview, print at once, PDF, the settings dialog.</summary>
 Public Class OutputTests
 
-    Private Const C_Lines As String = "SELECT count(*) FROM t_siire_rireki WHERE s_date BETWEEN 20261001 AND 20261130 AND tenpo = 1"
+    Private Const C_Lines As String = ProgramDriver.DemoLines & "AND tenpo = 1"
     Private Shared ReadOnly OutDir As String = Path.Combine(Path.GetTempPath(), "mt5041-test")
 
     Public Sub New()
@@ -23,10 +23,6 @@ Public Class OutputTests
 
     Private Shared Function ViewMessage() As String
         Return ProgramDriver.Open(Of FrmMT5041_履歴表示)().CntFP.mcntFPstrMsg
-    End Function
-
-    Private Shared Function Message(ByVal intNo As Integer) As String
-        Return CStr(ProgramDriver.Sql("SELECT text FROM m_msg WHERE msgno = " & intNo))
     End Function
 
     <Fact>
@@ -52,7 +48,7 @@ Public Class OutputTests
                 Return True
             End Function)
         Assert.Equal("仕入履歴問合せ_MT5041.csv", strOffered)
-        Assert.Equal({Message(27), Message(21), Message(22)}, strMsgs.ToArray())
+        Assert.Equal({ProgramDriver.Message(27), ProgramDriver.Message(21), ProgramDriver.Message(22)}, strMsgs.ToArray())
         Assert.False(File.Exists(Path.Combine(OutDir, "out.txt")))
         Dim strLines() As String = File.ReadAllText(strFile, ProgramDriver.SJIS).Split({vbCrLf}, StringSplitOptions.None)
         Assert.Equal(CLng(ProgramDriver.Sql(C_Lines)) + 3, strLines.Length)
@@ -114,7 +110,7 @@ Public Class OutputTests
             Function() ProgramDriver.AnswerFileDialog(strFile),
             Function() File.Exists(strFile) AndAlso ProgramDriver.Open(Of mFrmRptPrint)() Is Nothing)
         Assert.Equal("仕入履歴問合せ_MT5041.PDF", strOffered)
-        Assert.Equal(Message(22), strCancel)
+        Assert.Equal(ProgramDriver.Message(22), strCancel)
         Assert.False(blnReport)
         Dim strText As String = PdfText(strFile)
         Assert.Contains("本店", strText)

@@ -172,6 +172,14 @@ Public Class ProgramDriver
         Return gFrmプリント範囲 IsNot Nothing AndAlso gFrmプリント範囲.Visible
     End Function
 
+    ''' <summary>The count of the demo lines of the two demo months; the test adds its conditions.</summary>
+    Public Const DemoLines As String = "SELECT count(*) FROM t_siire_rireki WHERE s_date BETWEEN 20261001 AND 20261130 "
+
+    ''' <summary>The text of message n in the demo database.</summary>
+    Public Shared Function Message(ByVal intNo As Integer) As String
+        Return CStr(Sql("SELECT text FROM m_msg WHERE msgno = " & intNo))
+    End Function
+
     ''' <summary>Runs SQL on the demo database (test setup and expected values); the first value.</summary>
     Public Shared Function Sql(ByVal strSql As String) As Object
         Using cnn As New Npgsql.NpgsqlConnection("Host=127.0.0.1;Port=55432;Username=mt5041;Password=mt5041;Database=mt5041")

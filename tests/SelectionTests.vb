@@ -1,8 +1,6 @@
 ''' <summary>Jobs 6 and 7: free selection of stores (and departments), and the optional range filters.</summary>
 Public Class SelectionTests
 
-    Private Const C_Lines As String = "SELECT count(*) FROM t_siire_rireki WHERE s_date BETWEEN 20261001 AND 20261130 "
-
     Public Sub New()
         ProgramDriver.ResetSettings()
     End Sub
@@ -48,7 +46,7 @@ Public Class SelectionTests
         Finally
             File.Delete(ProgramDriver.DefinitionFile)
         End Try
-        Assert.Equal(CLng(ProgramDriver.Sql(C_Lines & "AND tenpo IN (1, 3) AND bumon = 20")), dtbStores.Rows.Count)
+        Assert.Equal(CLng(ProgramDriver.Sql(ProgramDriver.DemoLines & "AND tenpo IN (1, 3) AND bumon = 20")), dtbStores.Rows.Count)
         Assert.All(dtbStores.Rows.Cast(Of DataRow)(), Sub(r) Assert.Contains(CInt(r!TENPO), {1, 3}))
         Assert.True(blnEmptyMessage)
     End Sub
@@ -94,7 +92,7 @@ Public Class SelectionTests
             File.Delete(ProgramDriver.DefinitionFile)
         End Try
         For intF As Integer = 0 To 4
-            Dim lngExpected As Long = CLng(ProgramDriver.Sql(C_Lines & "AND " & filters(intF * 3 + 1) & " = " & filters(intF * 3 + 2)))
+            Dim lngExpected As Long = CLng(ProgramDriver.Sql(ProgramDriver.DemoLines & "AND " & filters(intF * 3 + 1) & " = " & filters(intF * 3 + 2)))
             Assert.True(lngExpected > 0 AndAlso lngExpected < 42)
             Assert.Equal(lngExpected, intCounts(intF))
         Next
