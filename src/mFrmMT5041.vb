@@ -249,6 +249,8 @@ Public Class mFrmMT5041
         mstrCommand = Command()
         'xmlファイルの読み込み
         subXml_画面定義_Read()
+        ' On Mono the read's Close (message 90) has already run FormClosed, which released the objects.
+        If gobjSystm Is Nothing Then Exit Sub
         '
         gobjSystm.subシステム_Clear_All()
         gobjSystm.mudtSYSTM(0).mintKAISYA = gintIni会社

@@ -89,6 +89,8 @@ Namespace cntFkeyPanel
             mcntFPstrMsg = ""
             mcntFPintPbar(0) = 0
             mcntFPintPbar(1) = 0
+            mlblMsg.Text = ""
+            mpbrBar.Value = 0
         End Sub
 
         ''' <summary>1 draws the keys, 5 shows the message, 6 shows the progress.</summary>

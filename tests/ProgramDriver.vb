@@ -34,12 +34,20 @@ Public Class ProgramDriver
                             CloseAll()
                         End Try
                     End Sub
+                ' An exception that the message loop catches fails the run too.
+                Dim hdlThread As ThreadExceptionEventHandler =
+                    Sub(s, e)
+                        If errFail Is Nothing Then errFail = e.Exception
+                        CloseAll()
+                    End Sub
+                AddHandler Application.ThreadException, hdlThread
                 tmr.Start()
                 Try
                     ModMT5041_Main.Main()
                 Catch ex As Exception
                     If errFail Is Nothing Then errFail = ex
                 End Try
+                RemoveHandler Application.ThreadException, hdlThread
                 tmr.Dispose()
             End Sub)
         thr.SetApartmentState(ApartmentState.STA)
