@@ -275,11 +275,13 @@ Public Class FrmMT5041_履歴表示
                 ' F7.
                 gintPrintType = 1
                 frmRptPrt.ShowDialog()
+                frmRptPrt.Dispose()
                 frmRptPrt = Nothing
 
             Case C_F即印刷  'F6 
                 gintPrintType = 2
                 frmRptPrt.ShowDialog()
+                frmRptPrt.Dispose()
                 frmRptPrt = Nothing
 
             Case C_FＰＤＦ  'F7 
@@ -289,6 +291,7 @@ Public Class FrmMT5041_履歴表示
                 If intRet = 0 Then  '20140523 add
                     gintPrintType = 3
                     frmRptPrt.ShowDialog()
+                    frmRptPrt.Dispose()
                     frmRptPrt = Nothing
                 End If
             Case 8  'F8 
@@ -508,27 +511,27 @@ Public Class FrmMT5041_履歴表示
                 ' A DBNull in any column read with CInt, CLng, CDec or CStr makes the conversion
                 ' throw. "####0" still prints 0 as "0".
                 strwork = strwork + Format(CInt(rowAuto!BUMON), "####0") + ","
-                strwork = strwork + CStr(rowAuto!BUMON_NM) + ","
+                strwork = strwork + FncCSV_Quote(CStr(rowAuto!BUMON_NM)) + ","
                 strwork = strwork + Format(CLng(rowAuto!JAN), "#0") + ","
-                strwork = strwork + CStr(rowAuto!JAN_NM) + ","
+                strwork = strwork + FncCSV_Quote(CStr(rowAuto!JAN_NM)) + ","
                 'DB設定表示
                 If gintSENMON = 1 Then '20140630 専門店411対応
                     strwork = strwork + Format(CInt(rowAuto!MAKER), "####0") + ","
-                    strwork = strwork + CStr(rowAuto!MAKER_NM) + ","
-                    strwork = strwork + CStr(rowAuto!HINCOSI) + ","
+                    strwork = strwork + FncCSV_Quote(CStr(rowAuto!MAKER_NM)) + ","
+                    strwork = strwork + FncCSV_Quote(CStr(rowAuto!HINCOSI)) + ","
                 End If
                 ' Pads to eight digits, so 1231 is written as 00001231.
                 strwork = strwork + Format(CInt(rowAuto!SDATE), "00000000") + ","
                 strwork = strwork + Format(rowAuto!SIIRE, "####0") + ","
-                strwork = strwork + CStr(rowAuto!SIIRE_NM) + ","
+                strwork = strwork + FncCSV_Quote(CStr(rowAuto!SIIRE_NM)) + ","
 
                 strwork = strwork + Format(CInt(rowAuto!TENPO), "####0") + ","
-                strwork = strwork + CStr(rowAuto!TENPO_NM) + ","
+                strwork = strwork + FncCSV_Quote(CStr(rowAuto!TENPO_NM)) + ","
 
                 strwork = strwork + Format(CInt(rowAuto!TANTO), "#0") + ","
-                strwork = strwork + CStr(rowAuto!TANTO_NM) + ","
+                strwork = strwork + FncCSV_Quote(CStr(rowAuto!TANTO_NM)) + ","
 
-                strwork = strwork + CStr(rowAuto!KUBN_NM) + ","
+                strwork = strwork + FncCSV_Quote(CStr(rowAuto!KUBN_NM)) + ","
 
                 strwork = strwork + Format(CInt(rowAuto!DENP), "#0") + ","
                 strwork = strwork + Format(CInt(rowAuto!HDENP), "#0") + ","
@@ -545,7 +548,7 @@ Public Class FrmMT5041_履歴表示
 
                 ' Every field, including the last, ends with a comma, so each line ends in a
                 ' trailing comma. The heading line does the same.
-                strwork = strwork + CStr(rowAuto!BIKOU) + ","
+                strwork = strwork + FncCSV_Quote(CStr(rowAuto!BIKOU)) + ","
 
                 If gobjCommDB.pfcCSV_Write_Item(gstrPGMID, True, strwork) Then
                 Else
@@ -559,6 +562,13 @@ Public Class FrmMT5041_履歴表示
                 End If
             Next
         End With
+    End Function
+    '******************************************************************************
+    '* CSV項目: a text that holds a comma, a quote or a line break is quoted, its quotes doubled
+    '******************************************************************************
+    Private Function FncCSV_Quote(ByVal strText As String) As String
+        If strText.IndexOfAny({","c, """"c, Chr(13), Chr(10)}) < 0 Then Return strText
+        Return """" + Replace(strText, """", """""") + """"
     End Function
     '******************************************************************************
     '* ランク名称

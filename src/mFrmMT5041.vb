@@ -1425,6 +1425,7 @@ Public Class mFrmMT5041
                 Dim mFrmMT5041_Setting As New FrmMT5041_設定
 
                 mFrmMT5041_Setting.ShowDialog()
+                mFrmMT5041_Setting.Dispose()
                 mFrmMT5041_Setting = Nothing
                 gFrmプリント範囲.CntFP.cntsubFP_Disp(1)
 

@@ -29,24 +29,29 @@ Public Class OutputTests
     Public Sub F8_WritesTheCsv_CancelAndWrongExtensionWriteNothing()
         Dim strFile As String = Path.Combine(OutDir, "out.csv")
         Dim strOffered As String = "", strMsgs As New List(Of String)
-        RunInView(
-            Function() ProgramDriver.ViewKey(8),
-            Function() ProgramDriver.AnswerFileDialog(strFile, strOffered),
-            Function()
-                If Not File.Exists(strFile) Then Return False
-                strMsgs.Add(ViewMessage())
-                Return ProgramDriver.ViewKey(8)
-            End Function,
-            Function() ProgramDriver.AnswerFileDialog(Nothing),
-            Function()
-                strMsgs.Add(ViewMessage())
-                Return ProgramDriver.ViewKey(8)
-            End Function,
-            Function() ProgramDriver.AnswerFileDialog(Path.Combine(OutDir, "out.txt")),
-            Function()
-                strMsgs.Add(ViewMessage())
-                Return True
-            End Function)
+        ProgramDriver.Sql("UPDATE m_syohn SET name = 'ハンカチ, ""大判""' WHERE tenpo = 0 AND jan = 4901234500073")
+        Try
+            RunInView(
+                Function() ProgramDriver.ViewKey(8),
+                Function() ProgramDriver.AnswerFileDialog(strFile, strOffered),
+                Function()
+                    If Not File.Exists(strFile) Then Return False
+                    strMsgs.Add(ViewMessage())
+                    Return ProgramDriver.ViewKey(8)
+                End Function,
+                Function() ProgramDriver.AnswerFileDialog(Nothing),
+                Function()
+                    strMsgs.Add(ViewMessage())
+                    Return ProgramDriver.ViewKey(8)
+                End Function,
+                Function() ProgramDriver.AnswerFileDialog(Path.Combine(OutDir, "out.txt")),
+                Function()
+                    strMsgs.Add(ViewMessage())
+                    Return True
+                End Function)
+        Finally
+            ProgramDriver.Sql("UPDATE m_syohn SET name = 'ハンカチ' WHERE tenpo = 0 AND jan = 4901234500073")
+        End Try
         Assert.Equal("仕入履歴問合せ_MT5041.csv", strOffered)
         Assert.Equal({ProgramDriver.Message(27), ProgramDriver.Message(21), ProgramDriver.Message(22)}, strMsgs.ToArray())
         Assert.False(File.Exists(Path.Combine(OutDir, "out.txt")))
@@ -56,6 +61,7 @@ Public Class OutputTests
         Assert.Equal("仕入履歴問合せ(MT5041)", strLines(0))
         Assert.Equal("部門,部門名称,商品,商品名称,伝票日付,仕入先,仕入先名称,店舗,店舗名称,担当,担当者名称,区分名称,仕入伝票,発注伝票,数量,原単価,原金額,売単価,売価金額,備考,", strLines(1))
         Assert.Matches("^\d+,[^,]+,\d{13},[^,]+,2026\d{4},\d+,[^,]+,1,本店,\d+,[^,]+,[^,]+,\d+,\d+,-?\d+,-?\d+\.\d\d,-?\d+\.\d\d,-?\d+,-?\d+,[^,]*,$", strLines(2))
+        Assert.Contains(strLines, Function(l) l Like "*,4901234500073,""ハンカチ, """"大判"""""",2026*")
         Assert.Contains("<XmlCSV_WRITE_PATHLast>" & OutDir & "</XmlCSV_WRITE_PATHLast>", File.ReadAllText(ProgramDriver.SettingsFile))
     End Sub
 
