@@ -69,7 +69,7 @@ Partial Class FrmMT5041_履歴表示
         Me.txtDate_F = New NnsTextBox.NnsTextBox
         Me.lblDate = New System.Windows.Forms.Label
         Me.lblTenpo_TNm = New System.Windows.Forms.Label
-        Me.txtTEnpo_T = New NnsTextBox.NnsTextBox
+        Me.txtTenpo_T = New NnsTextBox.NnsTextBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.BUMON = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.JAN = New System.Windows.Forms.DataGridViewTextBoxColumn
@@ -245,7 +245,7 @@ Partial Class FrmMT5041_履歴表示
         Me.GroupBox2.Controls.Add(Me.txtDate_F)
         Me.GroupBox2.Controls.Add(Me.lblDate)
         Me.GroupBox2.Controls.Add(Me.lblTenpo_TNm)
-        Me.GroupBox2.Controls.Add(Me.txtTEnpo_T)
+        Me.GroupBox2.Controls.Add(Me.txtTenpo_T)
         Me.GroupBox2.Controls.Add(Me.Label1)
         Me.GroupBox2.Controls.Add(Me.lblTenpo_FNm)
         Me.GroupBox2.Controls.Add(Me.txtTenpo_F)
@@ -621,32 +621,32 @@ Partial Class FrmMT5041_履歴表示
         Me.lblTenpo_TNm.Text = "対象年月 :"
         Me.lblTenpo_TNm.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'txtTEnpo_T
+        'txtTenpo_T
         '
-        Me.txtTEnpo_T.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.txtTEnpo_T.Location = New System.Drawing.Point(296, 14)
-        Me.txtTEnpo_T.Name = "txtTEnpo_T"
-        Me.txtTEnpo_T.NnsCharMode = NnsTextBox.NnsTextBox.CHAR_MODE.NUMBER
-        Me.txtTEnpo_T.NnsDecimal = 0
-        Me.txtTEnpo_T.NnsDefault = ""
-        Me.txtTEnpo_T.NnsErrValue = False
-        Me.txtTEnpo_T.NnsExitCheck = True
-        Me.txtTEnpo_T.NnsFormat = ""
-        Me.txtTEnpo_T.NnsMaxByte = 32767
-        Me.txtTEnpo_T.NnsMaxValue = New Decimal(New Integer() {99999999, 0, 0, 0})
-        Me.txtTEnpo_T.NnsMinValue = New Decimal(New Integer() {0, 0, 0, 0})
-        Me.txtTEnpo_T.NnsMode = NnsTextBox.NnsTextBox.USE_MODE.FULL
-        Me.txtTEnpo_T.NnsMsg = ""
-        Me.txtTEnpo_T.NnsNextFocus = True
-        Me.txtTEnpo_T.NnsOnlyChar = ""
-        Me.txtTEnpo_T.NnsSelAll = True
-        Me.txtTEnpo_T.Nnsﾏｲﾅｽ = False
-        Me.txtTEnpo_T.ReadOnly = True
-        Me.txtTEnpo_T.Size = New System.Drawing.Size(60, 19)
-        Me.txtTEnpo_T.TabIndex = 38
-        Me.txtTEnpo_T.TabStop = False
-        Me.txtTEnpo_T.Text = "1234"
-        Me.txtTEnpo_T.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtTenpo_T.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.txtTenpo_T.Location = New System.Drawing.Point(296, 14)
+        Me.txtTenpo_T.Name = "txtTenpo_T"
+        Me.txtTenpo_T.NnsCharMode = NnsTextBox.NnsTextBox.CHAR_MODE.NUMBER
+        Me.txtTenpo_T.NnsDecimal = 0
+        Me.txtTenpo_T.NnsDefault = ""
+        Me.txtTenpo_T.NnsErrValue = False
+        Me.txtTenpo_T.NnsExitCheck = True
+        Me.txtTenpo_T.NnsFormat = ""
+        Me.txtTenpo_T.NnsMaxByte = 32767
+        Me.txtTenpo_T.NnsMaxValue = New Decimal(New Integer() {99999999, 0, 0, 0})
+        Me.txtTenpo_T.NnsMinValue = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.txtTenpo_T.NnsMode = NnsTextBox.NnsTextBox.USE_MODE.FULL
+        Me.txtTenpo_T.NnsMsg = ""
+        Me.txtTenpo_T.NnsNextFocus = True
+        Me.txtTenpo_T.NnsOnlyChar = ""
+        Me.txtTenpo_T.NnsSelAll = True
+        Me.txtTenpo_T.Nnsﾏｲﾅｽ = False
+        Me.txtTenpo_T.ReadOnly = True
+        Me.txtTenpo_T.Size = New System.Drawing.Size(60, 19)
+        Me.txtTenpo_T.TabIndex = 38
+        Me.txtTenpo_T.TabStop = False
+        Me.txtTenpo_T.Text = "1234"
+        Me.txtTenpo_T.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label1
         '
@@ -965,7 +965,7 @@ Partial Class FrmMT5041_履歴表示
     Friend WithEvents lblTenpo_FNm As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents lblTenpo_TNm As System.Windows.Forms.Label
-    Friend WithEvents txtTEnpo_T As NnsTextBox.NnsTextBox
+    Friend WithEvents txtTenpo_T As NnsTextBox.NnsTextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents txtDate_F As NnsTextBox.NnsTextBox
     Friend WithEvents lblDate As System.Windows.Forms.Label

@@ -54,7 +54,7 @@ Public Class FrmMT5041_履歴表示
     Private Const C_Pメーカー売上 = 1
 
     '******************************************************************************
-    Private Sub FrmMT5041_問合せ_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmMT5041_履歴表示_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Reads the shared range form, which must still exist with its fields filled when this
         ' form loads.
         Dim frmPara As Frmプリント範囲.mFrmプリント範囲 = gFrmプリント範囲
@@ -67,11 +67,11 @@ Public Class FrmMT5041_履歴表示
         ' When the range screen hides its store To box, the To box, its name label and the tilde
         ' are hidden here too.
         If Not frmPara.txt店舗To.Visible Then
-            txtTEnpo_T.Visible = False
+            txtTenpo_T.Visible = False
             lblTenpo_TNm.Visible = False
             Label1.Visible = False
         Else
-            txtTEnpo_T.Text = frmPara.txt店舗To.Text
+            txtTenpo_T.Text = frmPara.txt店舗To.Text
             lblTenpo_TNm.Text = frmPara.lbl店舗NmTo.Text
         End If
 
@@ -115,7 +115,7 @@ Public Class FrmMT5041_履歴表示
 
     End Sub
 
-    Private Sub FrmMT2412_カレンダー_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub FrmMT5041_履歴表示_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         '初期処理
         Me.CntHP.mcntHP_Init()
@@ -247,7 +247,7 @@ Public Class FrmMT5041_履歴表示
     End Sub
 
     '******************************************************************************
-    Private Sub FrmMT2412_カレンダー_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub FrmMT5041_履歴表示_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         '*****************************************
         'KeyPreview = True
         '*****************************************
@@ -573,7 +573,7 @@ Public Class FrmMT5041_履歴表示
     '******************************************************************************
     '* ランク名称
     '******************************************************************************
-    Private Function FncRANK_Nmae(ByVal intType As Integer, ByVal intRanku As Integer) As String
+    Private Function FncRANK_Name(ByVal intType As Integer, ByVal intRanku As Integer) As String
         Dim strRE As String = ""
         If intType = 1 Then
             Select Case intRanku

@@ -22,7 +22,7 @@ Public Class RptMT5041_Out
     ''' before New. Rows added later are not printed. An empty table makes the first FetchData end
     ''' the report with no detail rows.
     ''' </summary>
-    Dim mintDitailMax As Integer = gdtbMain.Rows.Count
+    Dim mintDetailMax As Integer = gdtbMain.Rows.Count
     Dim Row_M As DataRow
     Dim strMakerNM As String
 
@@ -259,9 +259,9 @@ Public Class RptMT5041_Out
         End If
         '検索条件格納処理
         Call sub検索条件設定処理()
-        ' mintDitailMax was read at construction, so this total is the same count at which
+        ' mintDetailMax was read at construction, so this total is the same count at which
         ' FetchData stops.
-        gFrm問合せ表示.CntFP.mcntFPintPbar(0) = (mintDitailMax)
+        gFrm問合せ表示.CntFP.mcntFPintPbar(0) = (mintDetailMax)
 
 
         '帳票に印刷を設定
@@ -314,7 +314,7 @@ Public Class RptMT5041_Out
     Private Sub RptMT5041_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
 
         '取得データがなくなるまでループ その１ 2003.4.17
-        If mintI > mintDitailMax - 1 Then
+        If mintI > mintDetailMax - 1 Then
             eArgs.EOF = True        'EOFをtrueとし、レポートの作成を終了する
             Exit Sub
         End If
@@ -398,7 +398,7 @@ Public Class RptMT5041_Out
         Dim strsort As String = " POSY "
 
         '2004.11.10
-        Call subdtbTilet_New_Set(dtbTitle)
+        Call subdtbTitle_New_Set(dtbTitle)
         ' Starting at -1 makes intmax end as the last row index rather than the row count.
         intmax = -1
         'プレビューの最大数をカウント
@@ -433,30 +433,30 @@ Public Class RptMT5041_Out
         '２００４．１０追加
         'ラジオボタンの設定
         '委託区分
-        Const cintRbn3 As Integer = 2
+        Const cintRbn2 As Integer = 2
 
-        ' Radio entry 2 is paired with gintRbn2_Type. lbl11 is shown only when the entry's flag is
+        ' Radio entry 2 is paired with gintRbnFlag2. lbl11 is shown only when the entry's flag is
         ' 1. A type outside 1 to 8 leaves lbl11 visible with its layout text.
-        If gudtラジオボックス項目Data(cintRbn3).mintFlag = 1 Then
+        If gudtラジオボックス項目Data(cintRbn2).mintFlag = 1 Then
             lbl11.Visible = True
 
             Select Case gintRbnFlag2
                 Case 1
-                    lbl11.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm1
+                    lbl11.Text = gudtラジオボックス項目Data(cintRbn2).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn2).mstrchkNm1
                 Case 2
-                    lbl11.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm2
+                    lbl11.Text = gudtラジオボックス項目Data(cintRbn2).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn2).mstrchkNm2
                 Case 3
-                    lbl11.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm3
+                    lbl11.Text = gudtラジオボックス項目Data(cintRbn2).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn2).mstrchkNm3
                 Case 4
-                    lbl11.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm4
+                    lbl11.Text = gudtラジオボックス項目Data(cintRbn2).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn2).mstrchkNm4
                 Case 5
-                    lbl11.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm5
+                    lbl11.Text = gudtラジオボックス項目Data(cintRbn2).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn2).mstrchkNm5
                 Case 6
-                    lbl11.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm6
+                    lbl11.Text = gudtラジオボックス項目Data(cintRbn2).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn2).mstrchkNm6
                 Case 7
-                    lbl11.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm7
+                    lbl11.Text = gudtラジオボックス項目Data(cintRbn2).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn2).mstrchkNm7
                 Case 8
-                    lbl11.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm8
+                    lbl11.Text = gudtラジオボックス項目Data(cintRbn2).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn2).mstrchkNm8
                 Case Else
             End Select
 
@@ -465,7 +465,7 @@ Public Class RptMT5041_Out
         '店舗ソート
         Const cintRbn1 As Integer = 1
 
-        ' Radio entry 1 is paired with gintRbn1_Type and fills lbl12. A type outside 1 to 8 leaves
+        ' Radio entry 1 is paired with gintRbnFlag1 and fills lbl12. A type outside 1 to 8 leaves
         ' the layout text.
         If gudtラジオボックス項目Data(cintRbn1).mintFlag = 1 Then
             lbl12.Visible = True
@@ -493,30 +493,30 @@ Public Class RptMT5041_Out
         End If
         'ソート
         'レポート
-        Const cintRbn4 As Integer = 3
+        Const cintRbn3 As Integer = 3
 
         ' Radio entry 3 is paired with gintRbn3_Type and fills lbl13. A type outside 1 to 8 leaves
         ' the layout text.
-        If gudtラジオボックス項目Data(cintRbn4).mintFlag = 1 Then
+        If gudtラジオボックス項目Data(cintRbn3).mintFlag = 1 Then
             lbl13.Visible = True
 
             Select Case gintRbn3_Type
                 Case 1
-                    lbl13.Text = gudtラジオボックス項目Data(cintRbn4).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn4).mstrchkNm1
+                    lbl13.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm1
                 Case 2
-                    lbl13.Text = gudtラジオボックス項目Data(cintRbn4).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn4).mstrchkNm2
+                    lbl13.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm2
                 Case 3
-                    lbl13.Text = gudtラジオボックス項目Data(cintRbn4).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn4).mstrchkNm3
+                    lbl13.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm3
                 Case 4
-                    lbl13.Text = gudtラジオボックス項目Data(cintRbn4).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn4).mstrchkNm4
+                    lbl13.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm4
                 Case 5
-                    lbl13.Text = gudtラジオボックス項目Data(cintRbn4).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn4).mstrchkNm5
+                    lbl13.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm5
                 Case 6
-                    lbl13.Text = gudtラジオボックス項目Data(cintRbn4).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn4).mstrchkNm6
+                    lbl13.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm6
                 Case 7
-                    lbl13.Text = gudtラジオボックス項目Data(cintRbn4).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn4).mstrchkNm7
+                    lbl13.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm7
                 Case 8
-                    lbl13.Text = gudtラジオボックス項目Data(cintRbn4).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn4).mstrchkNm8
+                    lbl13.Text = gudtラジオボックス項目Data(cintRbn3).mstrGbxNm & Space(2) & gudtラジオボックス項目Data(cintRbn3).mstrchkNm8
                 Case Else
             End Select
 
@@ -569,7 +569,7 @@ Public Class RptMT5041_Out
     ''' Defines the five columns of the condition table. It is called on a new table; a second call
     ''' on the same table would fail on the duplicate column names.
     ''' </summary>
-    Private Sub subdtbTilet_New_Set(ByRef dtbtitle As DataTable)
+    Private Sub subdtbTitle_New_Set(ByRef dtbtitle As DataTable)
 
         '2004.11.10
         dtbtitle.Clear()

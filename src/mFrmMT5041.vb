@@ -270,7 +270,7 @@ Public Class mFrmMT5041
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub FrmMT5041_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub mFrmMT5041_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ' A local reference to the module-level dialog; setting it to Nothing at the end clears
         ' only this local.
         Dim gFrmプリント範囲 As Frmプリント範囲.mFrmプリント範囲
@@ -1767,11 +1767,11 @@ Public Class mFrmMT5041
     Private Sub sub部門_範囲_To_集計()
         Dim intI As Integer
         Dim intC As Integer
-        Dim intTenpoCnt_Max As Integer
+        Dim intBumon_Max As Integer
         Dim gFrmモニター明細 As Frmモニター明細.mFrmモニター明細
 
 
-        intTenpoCnt_Max = gFrmプリント範囲.gFrm部門選択.mintBumon_Max     '該当データを集計
+        intBumon_Max = gFrmプリント範囲.gFrm部門選択.mintBumon_Max     '該当データを集計
         gFrmモニター明細 = ModMT5041_Main.gFrmモニター明細
 
         intC = -1
@@ -1783,7 +1783,7 @@ Public Class mFrmMT5041
         gFrmモニター明細.mblnBumonFree = True
 
         ' Same pattern as the store list, for the ticked departments.
-        For intI = 0 To intTenpoCnt_Max - 1
+        For intI = 0 To intBumon_Max - 1
             If gFrmプリント範囲.gFrm部門選択.mudtBUMON_SET(intI).blnBSEL = True Then
 
                 intC = intC + 1
@@ -1836,11 +1836,11 @@ Public Class mFrmMT5041
     Private Sub subメーカー_範囲_To_集計()
         Dim intI As Integer
         Dim intC As Integer
-        Dim intTenpoCnt_Max As Integer
+        Dim intMaker_Max As Integer
         Dim gFrmモニター明細 As Frmモニター明細.mFrmモニター明細
 
 
-        intTenpoCnt_Max = gFrmプリント範囲.gFrmメーカー選択.mintmaker_Max     '該当データを集計
+        intMaker_Max = gFrmプリント範囲.gFrmメーカー選択.mintmaker_Max     '該当データを集計
 
         gFrmモニター明細 = ModMT5041_Main.gFrmモニター明細
 
@@ -1854,7 +1854,7 @@ Public Class mFrmMT5041
         gFrmモニター明細.mblnMakerFree = True
 
         ' Same pattern as the store list, for the ticked makers.
-        For intI = 0 To intTenpoCnt_Max - 1
+        For intI = 0 To intMaker_Max - 1
             If gFrmプリント範囲.gFrmメーカー選択.mudtmaker_SET(intI).blnSEL = True Then
 
                 intC = intC + 1
@@ -1872,11 +1872,11 @@ Public Class mFrmMT5041
     Private Sub sub季節_範囲_To_集計()
         Dim intI As Integer
         Dim intC As Integer
-        Dim intTenpoCnt_Max As Integer
+        Dim intKisetu_Max As Integer
         Dim gFrmモニター明細 As Frmモニター明細.mFrmモニター明細
 
 
-        intTenpoCnt_Max = gFrmプリント範囲.gFrm季節選択.mintKisetu_Max     '該当データを集計
+        intKisetu_Max = gFrmプリント範囲.gFrm季節選択.mintKisetu_Max     '該当データを集計
 
         gFrmモニター明細 = ModMT5041_Main.gFrmモニター明細
 
@@ -1889,7 +1889,7 @@ Public Class mFrmMT5041
         gFrmモニター明細.mintKISETU_Free_MAX = 0
         gFrmモニター明細.mblnKisetuFree = True
 
-        For intI = 0 To intTenpoCnt_Max - 1
+        For intI = 0 To intKisetu_Max - 1
             If gFrmプリント範囲.gFrm季節選択.mudtKISETU_SET(intI).blnSEL = True Then
 
                 intC = intC + 1
