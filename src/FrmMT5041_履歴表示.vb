@@ -287,8 +287,7 @@ Public Class FrmMT5041_履歴表示
             Case C_FＰＤＦ  'F7 
                 ' The report dialog opens only when the file dialog returns status 0; any other
                 ' status leaves only the panel message.
-                Dim intRet As Integer = subPDFFile_Out()
-                If intRet = 0 Then  '20140523 add
+                If subPDFFile_Out() = 0 Then  '20140523 add
                     gintPrintType = 3
                     frmRptPrt.ShowDialog()
                     frmRptPrt.Dispose()
@@ -330,7 +329,6 @@ Public Class FrmMT5041_履歴表示
     End Sub
     '******************************************************************************
     Private Sub subＣＳＶ書出処理()
-        Dim strfile_name As String
         Dim intret_mode As Integer
 
         With gobjCommDB
@@ -355,7 +353,6 @@ Public Class FrmMT5041_履歴表示
         '
         gobjCommDB.pfcCSV_Write_Main()
 
-        strfile_name = gobjCommDB.mstrCSV_Write_File_Name
         intret_mode = gobjCommDB.mintCSV_Write_Status
 
         ' Status 0 means a file was chosen. Statuses 1 and 2 and any other value only show
@@ -604,7 +601,6 @@ Public Class FrmMT5041_履歴表示
 
 
     Private Function subPDFFile_Out() As Integer
-        Dim strfile_name As String
         Dim intret_mode As Integer
 
         gobjCommDB.mstrCSV_Write_Title = Replace(Replace(gHeaderTitle, "　", ""), " ", "") + "ＰＤＦ書出し"   '件名
@@ -615,7 +611,6 @@ Public Class FrmMT5041_履歴表示
         '
         gobjCommDB.pfcCSV_Write_Main()
 
-        strfile_name = gobjCommDB.mstrCSV_Write_File_Name
         intret_mode = gobjCommDB.mintCSV_Write_Status
 
         If intret_mode = 0 Then

@@ -261,7 +261,7 @@ Public Class RptMT5041_Out
         Call sub検索条件設定処理()
         ' mintDetailMax was read at construction, so this total is the same count at which
         ' FetchData stops.
-        gFrm問合せ表示.CntFP.mcntFPintPbar(0) = (mintDetailMax)
+        gFrm問合せ表示.CntFP.mcntFPintPbar(0) = mintDetailMax
 
 
         '帳票に印刷を設定

@@ -1456,25 +1456,19 @@ Public Class mFrmMT5041
 
     Private Function fnc実行条件チェック() As Boolean
         Dim blnRetC As Boolean = True
-        Dim gFrmプリント範囲_Dummy As Frmプリント範囲.mFrmプリント範囲
-
-
-        gFrmプリント範囲_Dummy = gFrmプリント範囲
 
         ' An input error flagged on the dialog stops execution and shows message 17 in the
         ' function panel.
-        If gFrmプリント範囲_Dummy.mblnERR_On = True Then
+        If gFrmプリント範囲.mblnERR_On = True Then
             With gobjCommDB
                 If .FncGET_MSG(17, 17) = True Then
                     gFrmプリント範囲.CntFP.mcntFPstrMsg = .mstrMsg_1
                 End If
             End With
-            gFrmプリント範囲_Dummy.CntFP.cntsubFP_Disp(5)
+            gFrmプリント範囲.CntFP.cntsubFP_Disp(5)
             blnRetC = False
             Return blnRetC
         End If
-
-        gFrmプリント範囲_Dummy = Nothing
 
         Return blnRetC
     End Function
@@ -1484,14 +1478,7 @@ Public Class mFrmMT5041
     ''' </summary>
     Private Sub sub明細表示実行()
 
-        Dim gFrmSET As FrmMT5041_履歴表示
-
-        gFrmSET = gFrm問合せ表示
-
-        gFrmSET.ShowDialog()
-
-
-        gFrmSET = Nothing
+        gFrm問合せ表示.ShowDialog()
 
     End Sub
 
