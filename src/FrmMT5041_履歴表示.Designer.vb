@@ -49,20 +49,20 @@ Partial Class FrmMT5041_履歴表示
         Me.lblTenpo_FNm = New System.Windows.Forms.Label
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.txtDate_T = New NnsTextBox.NnsTextBox
-        Me.Label8 = New System.Windows.Forms.Label
+        Me.lblDate_Kara = New System.Windows.Forms.Label
         Me.txtSyohn_T = New NnsTextBox.NnsTextBox
-        Me.Label2 = New System.Windows.Forms.Label
+        Me.lblSyohn_Kara = New System.Windows.Forms.Label
         Me.txtSyohn_F = New NnsTextBox.NnsTextBox
         Me.lblSyohn = New System.Windows.Forms.Label
         Me.lblSiire_TNm = New System.Windows.Forms.Label
         Me.txtSiire_T = New NnsTextBox.NnsTextBox
-        Me.Label7 = New System.Windows.Forms.Label
+        Me.lblSiire_Kara = New System.Windows.Forms.Label
         Me.lblSiire_FNm = New System.Windows.Forms.Label
         Me.txtSiire_F = New NnsTextBox.NnsTextBox
         Me.lblSIIRE = New System.Windows.Forms.Label
         Me.lblBumon_TNm = New System.Windows.Forms.Label
         Me.txtBumon_T = New NnsTextBox.NnsTextBox
-        Me.Label4 = New System.Windows.Forms.Label
+        Me.lblBumon_Kara = New System.Windows.Forms.Label
         Me.lblBumon_FNm = New System.Windows.Forms.Label
         Me.txtBumon_F = New NnsTextBox.NnsTextBox
         Me.lblBumon = New System.Windows.Forms.Label
@@ -70,7 +70,7 @@ Partial Class FrmMT5041_履歴表示
         Me.lblDate = New System.Windows.Forms.Label
         Me.lblTenpo_TNm = New System.Windows.Forms.Label
         Me.txtTenpo_T = New NnsTextBox.NnsTextBox
-        Me.Label1 = New System.Windows.Forms.Label
+        Me.lblTenpo_Kara = New System.Windows.Forms.Label
         Me.BUMON = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.JAN = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.JAN_NM = New System.Windows.Forms.DataGridViewTextBoxColumn
@@ -225,20 +225,20 @@ Partial Class FrmMT5041_履歴表示
         'GroupBox2
         '
         Me.GroupBox2.Controls.Add(Me.txtDate_T)
-        Me.GroupBox2.Controls.Add(Me.Label8)
+        Me.GroupBox2.Controls.Add(Me.lblDate_Kara)
         Me.GroupBox2.Controls.Add(Me.txtSyohn_T)
-        Me.GroupBox2.Controls.Add(Me.Label2)
+        Me.GroupBox2.Controls.Add(Me.lblSyohn_Kara)
         Me.GroupBox2.Controls.Add(Me.txtSyohn_F)
         Me.GroupBox2.Controls.Add(Me.lblSyohn)
         Me.GroupBox2.Controls.Add(Me.lblSiire_TNm)
         Me.GroupBox2.Controls.Add(Me.txtSiire_T)
-        Me.GroupBox2.Controls.Add(Me.Label7)
+        Me.GroupBox2.Controls.Add(Me.lblSiire_Kara)
         Me.GroupBox2.Controls.Add(Me.lblSiire_FNm)
         Me.GroupBox2.Controls.Add(Me.txtSiire_F)
         Me.GroupBox2.Controls.Add(Me.lblSIIRE)
         Me.GroupBox2.Controls.Add(Me.lblBumon_TNm)
         Me.GroupBox2.Controls.Add(Me.txtBumon_T)
-        Me.GroupBox2.Controls.Add(Me.Label4)
+        Me.GroupBox2.Controls.Add(Me.lblBumon_Kara)
         Me.GroupBox2.Controls.Add(Me.lblBumon_FNm)
         Me.GroupBox2.Controls.Add(Me.txtBumon_F)
         Me.GroupBox2.Controls.Add(Me.lblBumon)
@@ -246,7 +246,7 @@ Partial Class FrmMT5041_履歴表示
         Me.GroupBox2.Controls.Add(Me.lblDate)
         Me.GroupBox2.Controls.Add(Me.lblTenpo_TNm)
         Me.GroupBox2.Controls.Add(Me.txtTenpo_T)
-        Me.GroupBox2.Controls.Add(Me.Label1)
+        Me.GroupBox2.Controls.Add(Me.lblTenpo_Kara)
         Me.GroupBox2.Controls.Add(Me.lblTenpo_FNm)
         Me.GroupBox2.Controls.Add(Me.txtTenpo_F)
         Me.GroupBox2.Controls.Add(Me.lblTenpo)
@@ -283,16 +283,16 @@ Partial Class FrmMT5041_履歴表示
         Me.txtDate_T.Text = "9999/99/99"
         Me.txtDate_T.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'Label8
+        'lblDate_Kara
         '
-        Me.Label8.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label8.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label8.Location = New System.Drawing.Point(758, 16)
-        Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(26, 18)
-        Me.Label8.TabIndex = 46
-        Me.Label8.Text = "～"
-        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblDate_Kara.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblDate_Kara.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblDate_Kara.Location = New System.Drawing.Point(758, 16)
+        Me.lblDate_Kara.Name = "lblDate_Kara"
+        Me.lblDate_Kara.Size = New System.Drawing.Size(26, 18)
+        Me.lblDate_Kara.TabIndex = 46
+        Me.lblDate_Kara.Text = "～"
+        Me.lblDate_Kara.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'txtSyohn_T
         '
@@ -322,16 +322,16 @@ Partial Class FrmMT5041_履歴表示
         Me.txtSyohn_T.Text = "12345678901234"
         Me.txtSyohn_T.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'Label2
+        'lblSyohn_Kara
         '
-        Me.Label2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label2.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label2.Location = New System.Drawing.Point(758, 53)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(26, 18)
-        Me.Label2.TabIndex = 74
-        Me.Label2.Text = "～"
-        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblSyohn_Kara.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblSyohn_Kara.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblSyohn_Kara.Location = New System.Drawing.Point(758, 53)
+        Me.lblSyohn_Kara.Name = "lblSyohn_Kara"
+        Me.lblSyohn_Kara.Size = New System.Drawing.Size(26, 18)
+        Me.lblSyohn_Kara.TabIndex = 74
+        Me.lblSyohn_Kara.Text = "～"
+        Me.lblSyohn_Kara.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'txtSyohn_F
         '
@@ -410,16 +410,16 @@ Partial Class FrmMT5041_履歴表示
         Me.txtSiire_T.Text = "1234"
         Me.txtSiire_T.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'Label7
+        'lblSiire_Kara
         '
-        Me.Label7.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label7.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label7.Location = New System.Drawing.Point(270, 34)
-        Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(26, 18)
-        Me.Label7.TabIndex = 51
-        Me.Label7.Text = "～"
-        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblSiire_Kara.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblSiire_Kara.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblSiire_Kara.Location = New System.Drawing.Point(270, 34)
+        Me.lblSiire_Kara.Name = "lblSiire_Kara"
+        Me.lblSiire_Kara.Size = New System.Drawing.Size(26, 18)
+        Me.lblSiire_Kara.TabIndex = 51
+        Me.lblSiire_Kara.Text = "～"
+        Me.lblSiire_Kara.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lblSiire_FNm
         '
@@ -510,16 +510,16 @@ Partial Class FrmMT5041_履歴表示
         Me.txtBumon_T.Text = "1234"
         Me.txtBumon_T.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'Label4
+        'lblBumon_Kara
         '
-        Me.Label4.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label4.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label4.Location = New System.Drawing.Point(758, 34)
-        Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(26, 18)
-        Me.Label4.TabIndex = 45
-        Me.Label4.Text = "～"
-        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblBumon_Kara.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblBumon_Kara.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblBumon_Kara.Location = New System.Drawing.Point(758, 34)
+        Me.lblBumon_Kara.Name = "lblBumon_Kara"
+        Me.lblBumon_Kara.Size = New System.Drawing.Size(26, 18)
+        Me.lblBumon_Kara.TabIndex = 45
+        Me.lblBumon_Kara.Text = "～"
+        Me.lblBumon_Kara.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lblBumon_FNm
         '
@@ -648,16 +648,16 @@ Partial Class FrmMT5041_履歴表示
         Me.txtTenpo_T.Text = "1234"
         Me.txtTenpo_T.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'Label1
+        'lblTenpo_Kara
         '
-        Me.Label1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Label1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label1.Location = New System.Drawing.Point(270, 14)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(26, 18)
-        Me.Label1.TabIndex = 37
-        Me.Label1.Text = "～"
-        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblTenpo_Kara.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblTenpo_Kara.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblTenpo_Kara.Location = New System.Drawing.Point(270, 14)
+        Me.lblTenpo_Kara.Name = "lblTenpo_Kara"
+        Me.lblTenpo_Kara.Size = New System.Drawing.Size(26, 18)
+        Me.lblTenpo_Kara.TabIndex = 37
+        Me.lblTenpo_Kara.Text = "～"
+        Me.lblTenpo_Kara.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'BUMON
         '
@@ -966,27 +966,27 @@ Partial Class FrmMT5041_履歴表示
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents lblTenpo_TNm As System.Windows.Forms.Label
     Friend WithEvents txtTenpo_T As NnsTextBox.NnsTextBox
-    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblTenpo_Kara As System.Windows.Forms.Label
     Friend WithEvents txtDate_F As NnsTextBox.NnsTextBox
     Friend WithEvents lblDate As System.Windows.Forms.Label
     Friend WithEvents lblBumon_TNm As System.Windows.Forms.Label
     Friend WithEvents txtBumon_T As NnsTextBox.NnsTextBox
-    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lblBumon_Kara As System.Windows.Forms.Label
     Friend WithEvents lblBumon_FNm As System.Windows.Forms.Label
     Friend WithEvents txtBumon_F As NnsTextBox.NnsTextBox
     Friend WithEvents lblBumon As System.Windows.Forms.Label
     Friend WithEvents lblSiire_TNm As System.Windows.Forms.Label
     Friend WithEvents txtSiire_T As NnsTextBox.NnsTextBox
-    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents lblSiire_Kara As System.Windows.Forms.Label
     Friend WithEvents lblSiire_FNm As System.Windows.Forms.Label
     Friend WithEvents txtSiire_F As NnsTextBox.NnsTextBox
     Friend WithEvents lblSIIRE As System.Windows.Forms.Label
     Friend WithEvents txtSyohn_F As NnsTextBox.NnsTextBox
     Friend WithEvents lblSyohn As System.Windows.Forms.Label
     Friend WithEvents txtSyohn_T As NnsTextBox.NnsTextBox
-    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblSyohn_Kara As System.Windows.Forms.Label
     Friend WithEvents txtDate_T As NnsTextBox.NnsTextBox
-    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents lblDate_Kara As System.Windows.Forms.Label
     Friend WithEvents BUMON As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents JAN As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents JAN_NM As System.Windows.Forms.DataGridViewTextBoxColumn

@@ -69,7 +69,7 @@ Public Class FrmMT5041_履歴表示
         If Not frmPara.txt店舗To.Visible Then
             txtTenpo_T.Visible = False
             lblTenpo_TNm.Visible = False
-            Label1.Visible = False
+            lblTenpo_Kara.Visible = False
         Else
             txtTenpo_T.Text = frmPara.txt店舗To.Text
             lblTenpo_TNm.Text = frmPara.lbl店舗NmTo.Text
